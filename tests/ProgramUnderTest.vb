@@ -3,16 +3,26 @@
 Public NotInheritable Class ProgramUnderTest
     Implements IDisposable
 
-    Public ReadOnly Main As Form1
+    Public Main As Form1
     Private ReadOnly ui As Thread
+    Private ReadOnly loaded As New ManualResetEventSlim()
 
     Public Sub New()
-        ui = New Thread(Sub() GetType(Form1).Assembly.EntryPoint.Invoke(Nothing, {New String() {}}))
+        ' Only the program's thread touches Windows Forms until its main window has loaded.
+        ui = New Thread(Sub()
+                            AddHandler Application.Idle, AddressOf Idle
+                            GetType(Form1).Assembly.EntryPoint.Invoke(Nothing, {New String() {}})
+                        End Sub)
         ui.SetApartmentState(ApartmentState.STA)
         ui.Start()
-        Main = WaitFor(Function() OpenForms().OfType(Of Form1)().FirstOrDefault(Function(f) f.IsHandleCreated))
-        ' Runs once the form has loaded.
-        Act(Main, Sub() Return)
+        If Not loaded.Wait(20000) Then Throw New TimeoutException()
+    End Sub
+
+    Private Sub Idle(sender As Object, e As EventArgs)
+        Main = Application.OpenForms.OfType(Of Form1)().FirstOrDefault()
+        If Main Is Nothing OrElse Control(Main, "TextBox_log").Text = "" Then Return
+        RemoveHandler Application.Idle, AddressOf Idle
+        loaded.Set()
     End Sub
 
     Public Shared Function WaitFor(Of T As Class)(found As Func(Of T), Optional seconds As Integer = 20) As T
@@ -52,9 +62,8 @@ Public NotInheritable Class ProgramUnderTest
     ' Clicks a button that opens a modal window, waits for that window and types keys into it as
     ' xdotool arguments, e.g. {"type", path} then {"key", "Return"}.
     Public Sub ClickAndAnswer(form As Form, name As String, ParamArray keys As String()())
-        Dim before = OpenForms().Length
         Dim clicked = form.BeginInvoke(New Action(Sub() CType(Control(form, name), Button).PerformClick()))
-        WaitFor(Function() If(OpenForms().Length > before, "", Nothing), 60)
+        WaitFor(Function() OpenForms().FirstOrDefault(Function(f) f.Visible AndAlso Not TypeOf f Is Form1 AndAlso Not TypeOf f Is Form2), 60)
         Thread.Sleep(300)
         For Each typed In keys
             Using xdotool = Diagnostics.Process.Start("xdotool", String.Join(" ", typed.Select(Function(a) """" & a & """")))

@@ -14,6 +14,14 @@ Public Class SerialTests
         program.ClickAndAnswer(program.Main, "Button_openHEX", {"type", path}, {"key", "Return"})
     End Sub
 
+    ' Connects, chooses the file, waits for the chip's "B", uploads and answers the message box.
+    Private Shared Sub Upload(program As ProgramUnderTest, path As String)
+        Connect(program)
+        Choose(program, path)
+        ProgramUnderTest.WaitFor(Function() If(Log(program).Contains("-Получен символ 'B'"), "", Nothing))
+        program.ClickAndAnswer(program.Main, "Button_writeHEX", {"key", "Return"})
+    End Sub
+
     Private Shared Function Log(program As ProgramUnderTest) As String
         Return program.Text(program.Main, "TextBox_log")
     End Function
@@ -48,10 +56,7 @@ Public Class SerialTests
     Public Sub UploadSendsTheFileAndReportsTheChipsAnswer()
         Dim good = HexFile("good.HEX", ":0400100001020304E2", ":02002000ABCD66", ":00000001FF")
         Using chip As New ChipStandIn(), program As New ProgramUnderTest()
-            Connect(program)
-            Choose(program, good)
-            ProgramUnderTest.WaitFor(Function() If(Log(program).Contains("'B'"), "", Nothing))
-            program.ClickAndAnswer(program.Main, "Button_writeHEX", {"key", "Return"})
+            Upload(program, good)
             Dim text = Log(program)
             Assert.Contains("-Прочитано " & New FileInfo(good).Length & " байт из файла", text)
             Assert.Contains("-Получен символ 'D'", text)
@@ -72,10 +77,7 @@ Public Class SerialTests
     Public Sub UploadWithAWrongChecksumReportsErrors()
         Dim bad = HexFile("bad.HEX", ":0400100001020304E3", ":00000001FF")
         Using chip As New ChipStandIn(), program As New ProgramUnderTest()
-            Connect(program)
-            Choose(program, bad)
-            ProgramUnderTest.WaitFor(Function() If(Log(program).Contains("'B'"), "", Nothing))
-            program.ClickAndAnswer(program.Main, "Button_writeHEX", {"key", "Return"})
+            Upload(program, bad)
             Assert.Contains("-Получен символ '#', ОШИБКА контрольной суммы", Log(program))
             Assert.EndsWith("-Загрузка завершена с ошибками. МК прошит некорректно", Log(program))
         End Using
@@ -101,7 +103,7 @@ Public Class SerialTests
         Using chip As New ChipStandIn(), program As New ProgramUnderTest()
             Connect(program)
             Dim port = CType(program.Main.GetType().GetProperty("SerialPort", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(program.Main), IO.Ports.SerialPort)
-            program.Main.BeginInvoke(New Action(Sub() CType(program.Control(program.Main, "Button_exit"), Button).PerformClick()))
+            program.Main.BeginInvoke(New Action(Sub() program.Click(program.Main, "Button_exit")))
             Assert.True(program.Ended)
             Assert.False(port.IsOpen)
         End Using
