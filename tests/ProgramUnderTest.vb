@@ -62,7 +62,7 @@ Public NotInheritable Class ProgramUnderTest
     ' Clicks a button that opens a modal window, waits for that window and types keys into it as
     ' xdotool arguments, e.g. {"type", path} then {"key", "Return"}.
     Public Sub ClickAndAnswer(form As Form, name As String, ParamArray keys As String()())
-        Dim clicked = form.BeginInvoke(New Action(Sub() CType(Control(form, name), Button).PerformClick()))
+        Dim clicked = form.BeginInvoke(New Action(Sub() Click(form, name)))
         WaitFor(Function() OpenForms().FirstOrDefault(Function(f) f.Visible AndAlso Not TypeOf f Is Form1 AndAlso Not TypeOf f Is Form2), 60)
         Thread.Sleep(300)
         For Each typed In keys
