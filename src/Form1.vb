@@ -43,10 +43,16 @@ Public Class Form1
 
     Private Sub Button_connect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_connect.Click
         If (SerialPort.IsOpen = False) Then
-            SerialPort.PortName = CStr(ComboBox_port.SelectedItem)
-            ' Val turns the selected text into a number. The baud list holds only numeric strings.
-            SerialPort.BaudRate = Val(ComboBox_baud.SelectedItem)
-            SerialPort.Open()
+            Try
+                SerialPort.PortName = CStr(ComboBox_port.SelectedItem)
+                ' Val turns the selected text into a number. The baud list holds only numeric strings.
+                SerialPort.BaudRate = Val(ComboBox_baud.SelectedItem)
+                SerialPort.Open()
+            Catch ex As Exception
+                ' No port chosen, or the chosen port is missing or busy.
+                AppLog("Не удалось подключиться: " + ex.Message)
+                Exit Sub
+            End Try
             ComboBox_port.Enabled = False
             ComboBox_baud.Enabled = False
             Button_connect.Text = "Отключиться"

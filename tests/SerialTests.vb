@@ -29,6 +29,11 @@ Public Class SerialTests
     <Fact>
     Public Sub ConnectOpensThePortAndDisconnectClosesIt()
         Using chip As New ChipStandIn(), program As New ProgramUnderTest()
+            ' No port chosen: the failure is logged and the program stays disconnected.
+            program.Act(program.Main, Sub() CType(program.Control(program.Main, "ComboBox_port"), ComboBox).SelectedIndex = -1)
+            program.Click(program.Main, "Button_connect")
+            Assert.Contains("-Не удалось подключиться: ", Log(program))
+            Assert.Equal("Подключиться", program.Text(program.Main, "Button_connect"))
             Connect(program)
             Assert.Contains("-Подключено к " & ChipStandIn.Port & " на скорости 19200 Бод", Log(program))
             Assert.Equal("Отключиться", program.Text(program.Main, "Button_connect"))
