@@ -102,11 +102,13 @@ Public Class Form1
     End Sub
 
     Private Sub SerialPort_DataReceived(ByVal sender As Object, ByVal e As System.IO.Ports.SerialDataReceivedEventArgs) Handles SerialPort.DataReceived
-        ' DataReceived runs on a worker thread, so one byte is read here and Invoke hands it to
-        ' the UI thread. Invoke waits, so Received_byte is handled before the next event
-        ' overwrites it.
-        Received_byte = SerialPort.ReadByte()
-        Me.Invoke(New EventHandler(AddressOf process_recived_byte))
+        ' DataReceived runs on a worker thread and one event may bring several bytes, so each
+        ' waiting byte is read here and Invoke hands it to the UI thread. Invoke waits, so
+        ' Received_byte is handled before the next byte overwrites it.
+        Do While SerialPort.BytesToRead > 0
+            Received_byte = SerialPort.ReadByte()
+            Me.Invoke(New EventHandler(AddressOf process_recived_byte))
+        Loop
     End Sub
 
     Sub process_recived_byte()

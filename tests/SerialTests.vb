@@ -80,10 +80,12 @@ Public Class SerialTests
 
     <Fact>
     Public Sub UploadWithAWrongChecksumReportsErrors()
-        Dim bad = HexFile("bad.HEX", ":0400100001020304E3", ":00000001FF")
+        ' The damaged end-of-file record brings "#" and "D" together.
+        Dim bad = HexFile("bad.HEX", ":0400100001020304E3", ":00000001FE")
         Using chip As New ChipStandIn(), program As New ProgramUnderTest()
             Upload(program, bad)
             Assert.Contains("-Получен символ '#', ОШИБКА контрольной суммы", Log(program))
+            Assert.Contains("-Получен символ 'D'", Log(program))
             Assert.EndsWith("-Загрузка завершена с ошибками. МК прошит некорректно", Log(program))
         End Using
     End Sub
