@@ -159,56 +159,75 @@ Public Class Form1
                         ' it as failed.
                         error_flag = False
 
-                        ClearHEXbuf()
-                        ' In Binary mode each FileGet of a Byte reads the next byte of the file.
-                        For count_i = 0 To FileLEN - 1
-                            FileGet(1, HEXbyte)
-                            HEXbuf(count_i) = HEXbyte
+                        ' Disconnect, exit and another upload stay off until this upload has ended.
+                        Button_connect.Enabled = False
+                        Button_writeHEX.Enabled = False
+                        Button_exit.Enabled = False
+                        Try
+                            ClearHEXbuf()
+                            ' In Binary mode each FileGet of a Byte reads the next byte of the file.
+                            For count_i = 0 To FileLEN - 1
+                                FileGet(1, HEXbyte)
+                                HEXbuf(count_i) = HEXbyte
+                                Application.DoEvents()
+                            Next
+                            AppLog("Прочитано " + CStr(FileLEN) + " байт из файла")
+
+                            AppLog("Начало загрузки в МК")
+                            ' Value runs from 0 to FileLEN - 1, which stays inside 0..Maximum. An empty
+                            ' file sends nothing and leaves Maximum at 0.
+                            ProgressBar_processing.Maximum = Math.Max(FileLEN - 1, 0)
+
                             Application.DoEvents()
-                        Next
-                        AppLog("Прочитано " + CStr(FileLEN) + " байт из файла")
+                            For count_n = 0 To FileLEN - 1
 
-                        AppLog("Начало загрузки в МК")
-                        ' Value runs from 0 to FileLEN - 1, which stays inside 0..Maximum.
-                        ProgressBar_processing.Maximum = FileLEN - 1
+                                ProgressBar_processing.Value = count_n
+                                ' These DoEvents calls let queued Invoke calls from DataReceived run
+                                ' during the send loop, so error_flag can change while bytes are still
+                                ' going out.
+                                Application.DoEvents()
 
-                        Application.DoEvents()
-                        For count_n = 0 To FileLEN - 1
+                                ' Bytes go out one at a time with a 3 ms pause after each. A
+                                ' 19000-byte file takes at least 57 s of pauses alone.
+                                SerialPort.Write(HEXbuf, count_n, 1)
+                                Application.DoEvents()
 
-                            ProgressBar_processing.Value = count_n
-                            ' These DoEvents calls let queued Invoke calls from DataReceived run
-                            ' during the send loop, so error_flag can change while bytes are still
-                            ' going out.
+                                System.Threading.Thread.Sleep(3)
+
+                            Next
+                            ' The chip answers the last record only after its final byte: wait up to a
+                            ' second for its 'D' before the result is read.
+                            For count_n = 1 To 1000
+                                If (start_flag = False) Then Exit For
+                                System.Threading.Thread.Sleep(1)
+                                Application.DoEvents()
+                            Next
+                            Application.DoEvents()
+                            ProgressBar_processing.Value = 0
                             Application.DoEvents()
 
-                            ' Bytes go out one at a time with a 3 ms pause after each. A
-                            ' 19000-byte file takes at least 57 s of pauses alone.
-                            SerialPort.Write(HEXbuf, count_n, 1)
+                            If (error_flag = True) Then
+                                error_flag = False
+                                AppLog("Загрузка завершена с ошибками. МК прошит некорректно")
+                                MsgBox("Загрузка завершена с ошибками. МК прошит некорректно.", MsgBoxStyle.Critical)
+                                Application.DoEvents()
+                            Else
+                                AppLog("Загрузка завершена без ошибок. МК успешно прошит")
+                                MsgBox("Загрузка завершена без ошибок. МК успешно прошит.", MsgBoxStyle.Exclamation)
+                                Application.DoEvents()
+                            End If
+
                             Application.DoEvents()
 
-                            System.Threading.Thread.Sleep(3)
-
-                        Next
-                        Application.DoEvents()
-                        ProgressBar_processing.Value = 0
-                        Application.DoEvents()
-
-                        If (error_flag = True) Then
-                            error_flag = False
-                            AppLog("Загрузка завершена с ошибками. МК прошит некорректно")
-                            MsgBox("Загрузка завершена с ошибками. МК прошит некорректно.", MsgBoxStyle.Critical)
-                            Application.DoEvents()
-                        Else
-                            AppLog("Загрузка завершена без ошибок. МК успешно прошит")
-                            MsgBox("Загрузка завершена без ошибок. МК успешно прошит.", MsgBoxStyle.Exclamation)
-                            Application.DoEvents()
-                        End If
-
-                        Application.DoEvents()
-
-                        ' Each upload needs a fresh 'B' from the chip before the next one starts.
-                        start_flag = False
-                        FileClose(1)
+                            ' Each upload needs a fresh 'B' from the chip before the next one starts.
+                            start_flag = False
+                        Finally
+                            ' The file closes and the buttons come back also when sending fails midway.
+                            FileClose(1)
+                            Button_connect.Enabled = True
+                            Button_writeHEX.Enabled = True
+                            Button_exit.Enabled = True
+                        End Try
                     Else
                         AppLog("МК не готов к прошивке, ожидается символ 'B'")
                         Application.DoEvents()
