@@ -59,7 +59,7 @@ Public Class Form2
         calc()
     End Sub
 
-    Private Sub ComboBox_speed_Format(ByVal sender As Object, ByVal e As System.Windows.Forms.ListControlConvertEventArgs) Handles ComboBox_speed.Format
+    Private Sub ComboBox_speed_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox_speed.SelectedIndexChanged
         Label4.Text = "NaN"
         TextBox_result.Text = "NaN"
     End Sub
