@@ -24,9 +24,7 @@ Public Class Form2
         If SaveFileDialog.FileName = "" Then Exit Sub
 
         FileOpen(2, SaveFileDialog.FileName, OpenMode.Output)
-        Dim s As String
-        s = TextBox_code.Text
-        Print(2, s)
+        Print(2, TextBox_code.Text)
         FileClose(2)
         Exit Sub
     End Sub
