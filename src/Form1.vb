@@ -96,7 +96,7 @@ Public Class Form1
 
     Sub ClearHEXbuf()
         Dim n As Integer
-        For n = 0 To 18999
+        For n = 0 To Capacity - 1
             HEXbuf(n) = 0
         Next
     End Sub
