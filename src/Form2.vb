@@ -31,7 +31,7 @@ Public Class Form2
 
     Public Sub calc()
         Dim KoeffVal As Integer
-        Dim Fout As Double
+        Dim ErrorPercent As Double
         ' Each Double result assigned to the Integer is rounded, so the divider is rounded to a
         ' whole number. Example: 8000000 / 16 = 500000, then 500000 / 19200 = 26.04 gives 26,
         ' minus 1 gives 25.
@@ -40,8 +40,8 @@ Public Class Form2
         KoeffVal = KoeffVal - 1
         ' Error in percent of the real speed against the chosen one. Example: 8000000 / (16 * 26)
         ' = 19230.77, which is 0.16 above 19200.
-        Fout = (Val(TextBox_qrz.Text) / (16 * (KoeffVal + 1)) * 100) / Val(ComboBox_speed.SelectedItem) - 100
-        Label4.Text = Format(Fout, "0.##")
+        ErrorPercent = (Val(TextBox_qrz.Text) / (16 * (KoeffVal + 1)) * 100) / Val(ComboBox_speed.SelectedItem) - 100
+        Label4.Text = Format(ErrorPercent, "0.##")
         ' High register takes bits 8 to 15, low register takes bits 0 to 7. For 25 they are 0 and
         ' 25.
         TextBox_result.Text = "Const Ubrrh_value = " & ((KoeffVal And 65280) >> 8) & vbCrLf & "Const Ubrrl_value = " & (KoeffVal And 255)
